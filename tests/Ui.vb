@@ -1,0 +1,112 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's main window, the default instance as My.Application makes it, on a thread of
+''' its own, as the program does, and lets tests act on it and answer its message boxes.
+''' </summary>
+Module Ui
+    Public Main As Global.NanoCommander.NanoCommander
+    Private Changes As Integer
+
+    Sub Start()
+        If Main IsNot Nothing Then Return
+        Dim ready As New Threading.ManualResetEvent(False)
+        Dim t As New Threading.Thread(Sub()
+                                          Main = Global.NanoCommander.My.MyProject.Forms.NanoCommander
+                                          AddHandler Main.Shown, Sub() ready.Set()
+                                          Application.Run(Main)
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        If Not ready.WaitOne(60000) Then Throw New TimeoutException("the main window did not show")
+    End Sub
+
+    Function [Get](Of T)(ByVal f As Func(Of T)) As T
+        Return CType(Main.Invoke(f), T)
+    End Function
+
+    Sub [Do](ByVal a As Action)
+        Main.Invoke(a)
+    End Sub
+
+    ''' <summary>Starts an action that opens a modal box, without waiting for it.</summary>
+    Sub Post(ByVal a As Action)
+        Main.BeginInvoke(a)
+    End Sub
+
+    Sub WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 20000)
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While Not [Get](cond)
+            If sw.ElapsedMilliseconds > ms Then Throw New TimeoutException("condition not met")
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    Private Function Box() As Form
+        For Each f As Form In Application.OpenForms
+            If f.Modal Then Return f
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Waits for a modal box (message box, input box or file dialog), types Input into it where it
+    ''' has a text field, closes it with Result (Open for a file dialog) and returns its text.
+    ''' </summary>
+    Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK, Optional ByVal Input As String = Nothing) As String
+        Dim text As String = Nothing
+        WaitFor(Function() Box() IsNot Nothing)
+        [Do](Sub()
+                 Dim f As Form = Box()
+                 Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                 text = If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)
+                 For Each c As Control In All(f)
+                     If Input IsNot Nothing AndAlso (TypeOf c Is TextBox OrElse TypeOf c Is ComboBox) AndAlso c.Visible Then
+                         c.Text = Input
+                         Input = Nothing
+                     End If
+                 Next
+                 For Each c As Control In All(f)
+                     If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = "Open" Then
+                         CType(c, Button).PerformClick()
+                         Return
+                     End If
+                 Next
+                 f.DialogResult = Result
+             End Sub)
+        Return text
+    End Function
+
+    Private Function All(ByVal c As Control) As List(Of Control)
+        Dim l As New List(Of Control)
+        For Each child As Control In c.Controls
+            l.Add(child)
+            l.AddRange(All(child))
+        Next
+        Return l
+    End Function
+
+    ''' <summary>Gives the device stand-in new options; it starts afresh from them.</summary>
+    Sub Device(ParamArray options() As String)
+        Dim file As String = Environment.GetEnvironmentVariable("STANDIN_OPTIONS")
+        IO.File.WriteAllLines(file, options)
+        Changes += 1
+        IO.File.SetLastWriteTime(file, DateTime.Now.AddMinutes(Changes))
+    End Sub
+
+    ''' <summary>Chooses the stand-in's port at address A4 as a user does, after giving it options.</summary>
+    Sub Connect(ParamArray options() As String)
+        Start()
+        Device(options)
+        [Do](Sub()
+                 Main.ComboBoxAddress.Text = "0xA4"
+                 Main.ComboBoxPort.SelectedIndex = Main.ComboBoxPort.FindStringExact("/dev/ttyUSB0")
+                 Main.bReconnect.PerformClick()
+             End Sub)
+    End Sub
+
+    Function Info() As String
+        Return [Get](Function() Main.InfoBox.Text)
+    End Function
+End Module
