@@ -23,11 +23,16 @@ Module Ui
     End Sub
 
     Function [Get](Of T)(ByVal f As Func(Of T)) As T
-        Return CType(Main.Invoke(f), T)
+        Dim r = Main.BeginInvoke(f)
+        If Not r.AsyncWaitHandle.WaitOne(30000) Then Throw New TimeoutException("the window is held by: " & Answer())
+        Return CType(Main.EndInvoke(r), T)
     End Function
 
     Sub [Do](ByVal a As Action)
-        Main.Invoke(a)
+        [Get](Function()
+                  a()
+                  Return True
+              End Function)
     End Sub
 
     ''' <summary>Starts an action that opens a modal box, without waiting for it.</summary>
@@ -62,7 +67,7 @@ Module Ui
                  Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                  text = If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)
                  For Each c As Control In All(f)
-                     If Input IsNot Nothing AndAlso (TypeOf c Is TextBox OrElse TypeOf c Is ComboBox) AndAlso c.Visible Then
+                     If Input IsNot Nothing AndAlso c.Visible AndAlso (TypeOf c Is TextBox OrElse (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)) Then
                          c.Text = Input
                          Input = Nothing
                      End If
@@ -90,9 +95,11 @@ Module Ui
     ''' <summary>Gives the device stand-in new options; it starts afresh from them.</summary>
     Sub Device(ParamArray options() As String)
         Dim file As String = Environment.GetEnvironmentVariable("STANDIN_OPTIONS")
-        IO.File.WriteAllLines(file, options)
+        IO.File.WriteAllLines(file & ".new", options)
         Changes += 1
-        IO.File.SetLastWriteTime(file, DateTime.Now.AddMinutes(Changes))
+        IO.File.SetLastWriteTime(file & ".new", DateTime.Now.AddMinutes(Changes))
+        IO.File.Delete(file)
+        IO.File.Move(file & ".new", file)
     End Sub
 
     ''' <summary>Chooses the stand-in's port at address A4 as a user does, after giving it options.</summary>
@@ -101,9 +108,24 @@ Module Ui
         Device(options)
         [Do](Sub()
                  Main.ComboBoxAddress.Text = "0xA4"
+                 Main.ComboBoxAxis.SelectedIndex = 0
                  Main.ComboBoxPort.SelectedIndex = Main.ComboBoxPort.FindStringExact("/dev/ttyUSB0")
                  Main.bReconnect.PerformClick()
              End Sub)
+    End Sub
+
+    Sub Click(ByVal b As Object)
+        [Do](Sub() b.PerformClick())
+    End Sub
+
+    ''' <summary>Types a character into a control, as its KeyPress handlers see it.</summary>
+    Sub Key(ByVal c As Control, ByVal ch As Char)
+        [Do](Sub() GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {New KeyPressEventArgs(ch)}))
+    End Sub
+
+    Sub Enter(ByVal c As Control, ByVal text As String)
+        [Do](Sub() c.Text = text)
+        Key(c, ChrW(13))
     End Sub
 
     Function Info() As String
