@@ -244,6 +244,7 @@ Partial Public Class NanoCommander
         Else
             LogFile.WriteLine("Logging end: " & System.DateTime.Now.ToString)
             LogFile.Close()
+            LogFile = Nothing
             WriteLog = False
             ButtonLog.Text = "Start Logging"
             ButtonLog.ForeColor = Color.Black

@@ -19,8 +19,18 @@ Module Ui
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.IsBackground = True
         t.Start()
-        If Not ready.WaitOne(60000) Then Throw New TimeoutException("the main window did not show")
+        If Not ready.WaitOne(30000) Then
+            Dim fd = open("/tmp/dump.txt", &H41, &H1A4)
+            dup2(fd, 1)
+            kill(Diagnostics.Process.GetCurrentProcess().Id, 3)
+            Threading.Thread.Sleep(3000)
+            Throw New TimeoutException("the main window did not show")
+        End If
     End Sub
+
+    Declare Function open Lib "libc" (ByVal path As String, ByVal flags As Integer, ByVal mode As Integer) As Integer
+    Declare Function dup2 Lib "libc" (ByVal a As Integer, ByVal b As Integer) As Integer
+    Declare Function kill Lib "libc" (ByVal pid As Integer, ByVal sig As Integer) As Integer
 
     Function [Get](Of T)(ByVal f As Func(Of T)) As T
         Dim r = Main.BeginInvoke(f)
