@@ -99,7 +99,7 @@ Partial Public Class NanoCommander
 
     'setting file and setting control:
     Dim SettingFile As String
-    Dim PortIndex As Integer
+    Dim PortIndex As Integer = -1
 #End Region
 
 #Region "Controls"

@@ -11,26 +11,23 @@ Module Ui
     Sub Start()
         If Main IsNot Nothing Then Return
         Dim ready As New Threading.ManualResetEvent(False)
+        Dim failure As Exception = Nothing
         Dim t As New Threading.Thread(Sub()
-                                          Main = Global.NanoCommander.My.MyProject.Forms.NanoCommander
-                                          AddHandler Main.Shown, Sub() ready.Set()
-                                          Application.Run(Main)
+                                          Try
+                                              Main = Global.NanoCommander.My.MyProject.Forms.NanoCommander
+                                              AddHandler Main.Shown, Sub() ready.Set()
+                                              Application.Run(Main)
+                                          Catch ex As Exception
+                                              failure = ex
+                                              ready.Set()
+                                          End Try
                                       End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)
         t.IsBackground = True
         t.Start()
-        If Not ready.WaitOne(30000) Then
-            Dim fd = open("/tmp/dump.txt", &H41, &H1A4)
-            dup2(fd, 1)
-            kill(Diagnostics.Process.GetCurrentProcess().Id, 3)
-            Threading.Thread.Sleep(3000)
-            Throw New TimeoutException("the main window did not show")
-        End If
+        If Not ready.WaitOne(60000) Then Throw New TimeoutException("the main window did not show")
+        If failure IsNot Nothing Then Throw New Exception("the main window failed", failure)
     End Sub
-
-    Declare Function open Lib "libc" (ByVal path As String, ByVal flags As Integer, ByVal mode As Integer) As Integer
-    Declare Function dup2 Lib "libc" (ByVal a As Integer, ByVal b As Integer) As Integer
-    Declare Function kill Lib "libc" (ByVal pid As Integer, ByVal sig As Integer) As Integer
 
     Function [Get](Of T)(ByVal f As Func(Of T)) As T
         Dim r = Main.BeginInvoke(f)
@@ -50,6 +47,19 @@ Module Ui
         Main.BeginInvoke(a)
     End Sub
 
+    ''' <summary>Runs an action that may open message boxes, and answers them OK until it ends.</summary>
+    Sub DoAnswering(ByVal a As Action)
+        Dim done As Boolean = False
+        Post(Sub()
+                 a()
+                 done = True
+             End Sub)
+        WaitFor(Function()
+                    If Not done AndAlso Box() IsNot Nothing Then Box().DialogResult = DialogResult.OK
+                    Return done
+                End Function, 60000)
+    End Sub
+
     Sub WaitFor(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 20000)
         Dim sw = Diagnostics.Stopwatch.StartNew()
         While Not [Get](cond)
@@ -58,11 +68,12 @@ Module Ui
         End While
     End Sub
 
+    ''' <summary>The newest modal box.</summary>
     Private Function Box() As Form
+        Box = Nothing
         For Each f As Form In Application.OpenForms
-            If f.Modal Then Return f
+            If f.Modal Then Box = f
         Next
-        Return Nothing
     End Function
 
     ''' <summary>
@@ -71,6 +82,7 @@ Module Ui
     ''' </summary>
     Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK, Optional ByVal Input As String = Nothing) As String
         Dim text As String = Nothing
+        Dim dialog As Form = Nothing
         WaitFor(Function() Box() IsNot Nothing)
         [Do](Sub()
                  Dim f As Form = Box()
@@ -84,12 +96,15 @@ Module Ui
                  Next
                  For Each c As Control In All(f)
                      If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = "Open" Then
-                         CType(c, Button).PerformClick()
+                         dialog = f
+                         Post(Sub() CType(c, Button).PerformClick())
                          Return
                      End If
                  Next
                  f.DialogResult = Result
              End Sub)
+        ' a file dialog stays until its choice is taken, or a box of the program's opens over it
+        If dialog IsNot Nothing Then WaitFor(Function() Not dialog.Visible OrElse Box() IsNot dialog)
         Return text
     End Function
 
