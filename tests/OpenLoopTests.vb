@@ -108,6 +108,10 @@ Public Class OpenLoopTests
         Ui.Do(Sub() Main.TextBoxReadValue.Text = "")
         Ui.Click(Main.ButtonReadVar)
         Assert.Equal("-1234", Ui.Get(Function() Main.TextBoxReadValue.Text))
+        ' Ctrl + Shift + double click lets the value box be typed in
+        Dim p As Drawing.Point = Ui.Get(Function() Main.TextBoxReadValue.PointToScreen(New Drawing.Point(5, 5)))
+        Diagnostics.Process.Start("xdotool", "mousemove " & p.X & " " & p.Y & " keydown ctrl keydown shift click --repeat 2 1 keyup shift keyup ctrl").WaitForExit()
+        Ui.WaitFor(Function() Not Main.TextBoxReadValue.ReadOnly)
         ' a g2 controller reads float variables in hundredths
         Ui.Connect("app=2.4", "version=2.0.0.1")
         Ui.Do(Sub() Main.TextBoxReadVar.Text = "13")

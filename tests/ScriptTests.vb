@@ -26,29 +26,31 @@ Public Class ScriptTests
         Ui.Answer(Input:=IO.Path.Combine(Dir, "script.txt"))
         Ui.WaitFor(Function() Main.TextBoxScript.Text = IO.Path.Combine(Dir, "script.txt"))
         Run("' moves the board", "axis 0", "setposition 0", "repeat 2", "repeat 3", "move 10", "delay 100", "endrepeat", "endrepeat",
-            "setvar 20 7", "getvar 20 1", "commandvar 1 0 1", "moveto $1 300",
+            "setvar 20 7", "getvar 20 1", "commandvar 1 0 1", "setvar 21 2", "getvar 21 2", "repeatvar 2", "command 1 0 1", "endrepeat", "moveto $1 300",
             "whilevar 12 = 0", "openloop 100", "endwhile",
             "disablelog", "moveto 5", "enablelog",
             "setaddress 112", "#70 moveto 5", "#70", "home")
         Ui.WaitFor(Function() Main.TextBoxLoopCount.Text Like "#:#")
         Assert.Equal("Finished", Outcome())
-        Assert.Equal("23", Ui.Get(Function() Main.TextBoxScriptProgress.Text))
+        Assert.Equal("28", Ui.Get(Function() Main.TextBoxScriptProgress.Text))
         Ui.Click(Main.ButtonLog)
         Dim lines() As String = IO.File.ReadAllLines(log).Skip(3).Select(Function(l) System.Text.RegularExpressions.Regex.Replace(l.Substring(Math.Min(36, l.Length)), " +", " ")).ToArray()
         Assert.Equal({"A4 setposition(11) 0 0 0 0", "A4 move(1) 0 10 10 10", "A4 move(1) 0 10 20 20", "A4 move(1) 0 10 30 30", "A4 move(1) 0 10 40 40",
-                      "A4 move(1) 0 10 50 50", "A4 move(1) 0 10 60 60", "A4 move(1) 0 7 67 67", "A4 moveto(2) 1 300 300 44", "A4 openloop(7) 0 100 67 67",
-                      "A4 invalid 0 112No answer from device at address 0xA4", "70 saveparamaters(13) 0 0 5 5", "70 moveto(2) 0 5 5 5", "70 home(4) 0 0 0 0"}, lines.Take(14).ToArray())
-        Assert.Equal(15, lines.Length)
+                      "A4 move(1) 0 10 50 50", "A4 move(1) 0 10 60 60", "A4 move(1) 0 7 67 67", "A4 move(1) 0 1 68 68", "A4 move(1) 0 1 69 69", "A4 moveto(2) 1 300 300 44", "A4 openloop(7) 0 100 69 69",
+                      "A4 invalid 0 112No answer from device at address 0xA4", "70 saveparamaters(13) 0 0 5 5", "70 moveto(2) 0 5 5 5", "70 home(4) 0 0 0 0"}, lines.Take(16).ToArray())
+        Assert.Equal(17, lines.Length)
     End Sub
 
     <Fact>
     Sub J21_LogCommands()
         Ui.Connect()
+        IO.File.Delete("10203040.csv")
         Dim recorder As String = IO.Path.Combine(Dir, "rec.sh")
         IO.File.WriteAllText(recorder, "#!/bin/sh" & vbLf & "echo ""$1"" > " & Dir & "/arg.txt" & vbLf)
         Diagnostics.Process.Start("chmod", "+x " & recorder).WaitForExit()
         Run("logopen " & Dir & "/run nd", "log a{10}b{12}", "log {0}{/n}", "logbasiccardinfo", "forcemeasurementtest 0",
-            "currentmeasurementtest", "logfilewriteasline true", "anglemeasurementtest", "logiterationnumber", "logfilewriteasline false", "logclose", "extapp " & recorder)
+            "currentmeasurementtest", "logfilewriteasline true", "anglemeasurementtest", "logiterationnumber", "logfilewriteasline false", "logclose", "extapp " & recorder,
+            "logopen #sn csv", "bladestraightnesstest", "logclose")
         Assert.Equal("Connect to scope", Ui.Answer())
         Ui.Answer(Input:="1.5")
         Assert.Equal("Unplug shutter", Ui.Answer())
@@ -57,6 +59,7 @@ Public Class ScriptTests
         Assert.Equal("Finished", Outcome())
         Dim file As String = Dir & "/run_10203040_" & DateTime.Now.ToString("ddMMyy") & ".log"
         Assert.Matches("^a400b0,00\n10203040,\d\d/\d\d/\d{4} \d\d:\d\d:\d\d,1\.3\.0\.7,2,21\.5,0\.2,2\n1\n\n\n$", IO.File.ReadAllText(file))
+        Assert.Equal("2," & vbLf, IO.File.ReadAllText("10203040.csv"))
         Ui.WaitFor(Function() IO.File.Exists(Dir & "/arg.txt"))
         Assert.Equal(file, IO.File.ReadAllText(Dir & "/arg.txt").Trim())
     End Sub
