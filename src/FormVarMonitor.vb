@@ -142,14 +142,19 @@ Public Class FormVarMonitor
                 s = ";" & s
             Next
         End If
-        LogFile.WriteLine(s)
+        ' The sampling worker and the main window's clicks write here at once.
+        SyncLock Me
+            If LogFile IsNot Nothing Then LogFile.WriteLine(s)
+        End SyncLock
     End Sub
 
     Private Sub LogFileClose()
         If LogFile Is Nothing Then Exit Sub
-        LogFile.WriteLine(">> Logging end: " & DateTime.Now.ToString())
-        LogFile.Close()
-        LogFile = Nothing
+        SyncLock Me
+            LogFile.WriteLine(">> Logging end: " & DateTime.Now.ToString())
+            LogFile.Close()
+            LogFile = Nothing
+        End SyncLock
     End Sub
 
     'Execute command using communication protocol

@@ -90,6 +90,7 @@ Public Class MonitorUpgradeSettingsTests
         IO.File.WriteAllBytes(other, {1, 2, 3})
         OpenUpgrade(other)
         Assert.Equal("File name not match to device!", Ui.Answer())
+        Ui.WaitFor(Function() Ui.Box() Is Nothing)
         Ui.Do(Sub() Global.NanoCommander.My.MyProject.Forms.frmFWupgrade.Close())
         ' a controller of another major version
         Ui.Connect("version=3.0.0.1", "app=2.4")

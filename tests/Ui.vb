@@ -69,7 +69,7 @@ Module Ui
     End Sub
 
     ''' <summary>The newest modal box.</summary>
-    Private Function Box() As Form
+    Function Box() As Form
         Box = Nothing
         For Each f As Form In Application.OpenForms
             If f.Modal Then Box = f
@@ -82,10 +82,11 @@ Module Ui
     ''' </summary>
     Function Answer(Optional ByVal Result As DialogResult = DialogResult.OK, Optional ByVal Input As String = Nothing) As String
         Dim text As String = Nothing
-        Dim dialog As Form = Nothing
+        Dim answered As Form = Nothing
         WaitFor(Function() Box() IsNot Nothing)
         [Do](Sub()
                  Dim f As Form = Box()
+                 answered = f
                  Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                  text = If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)
                  For Each c As Control In All(f)
@@ -96,15 +97,15 @@ Module Ui
                  Next
                  For Each c As Control In All(f)
                      If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = "Open" Then
-                         dialog = f
                          Post(Sub() CType(c, Button).PerformClick())
                          Return
                      End If
                  Next
                  f.DialogResult = Result
              End Sub)
-        ' a file dialog stays until its choice is taken, or a box of the program's opens over it
-        If dialog IsNot Nothing Then WaitFor(Function() Not dialog.Visible OrElse Box() IsNot dialog)
+        ' a box stays until it is closed, and a file dialog until its choice is taken, or a box of
+        ' the program's opens over it
+        WaitFor(Function() Not answered.Visible OrElse Box() IsNot answered)
         Return text
     End Function
 
