@@ -14,6 +14,16 @@ Module Ui
         Dim failure As Exception = Nothing
         Dim t As New Threading.Thread(Sub()
                                           Try
+                                              ' Opening the display once first, before System.Drawing and Windows
+                                              ' Forms do, keeps Mono's own opening from failing now and then.
+                                              For i As Integer = 1 To 50
+                                                  Dim d As IntPtr = XOpenDisplay(IntPtr.Zero)
+                                                  If d <> IntPtr.Zero Then
+                                                      XCloseDisplay(d)
+                                                      Exit For
+                                                  End If
+                                                  Threading.Thread.Sleep(100)
+                                              Next
                                               Main = Global.NanoCommander.My.MyProject.Forms.NanoCommander
                                               AddHandler Main.Shown, Sub() ready.Set()
                                               Application.Run(Main)
@@ -28,6 +38,9 @@ Module Ui
         If Not ready.WaitOne(60000) Then Throw New TimeoutException("the main window did not show")
         If failure IsNot Nothing Then Throw New Exception("the main window failed", failure)
     End Sub
+
+    Declare Function XOpenDisplay Lib "libX11.so.6" (ByVal name As IntPtr) As IntPtr
+    Declare Function XCloseDisplay Lib "libX11.so.6" (ByVal d As IntPtr) As Integer
 
     Function [Get](Of T)(ByVal f As Func(Of T)) As T
         Dim r = Main.BeginInvoke(f)
