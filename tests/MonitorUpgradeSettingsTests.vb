@@ -103,17 +103,19 @@ Public Class MonitorUpgradeSettingsTests
     Sub J25_SettingsComeBackOnTheNextStart()
         Ui.Start()
         Ui.Device("address=A6")
-        Ui.DoAnswering(Sub()
-                  Dim f As New Global.NanoCommander.NanoCommander()
-                  f.Show()
-                  f.ComboBoxPort.SelectedIndex = f.ComboBoxPort.FindStringExact("/dev/ttyUSB0")
-                  f.ComboBoxAddress.SelectedIndex = f.ComboBoxAddress.FindStringExact("0xA6")
-                  f.ComboBoxAxis.SelectedIndex = 1
-                  f.TextBoxScript.Text = "/tmp/s.txt"
-                  f.TextBoxLog.Text = "/tmp/l.log"
-                  f.TextBoxSection.Text = "007"
-                  f.Close()
-              End Sub)
+        Dim start As Func(Of String, String, String, String, Global.NanoCommander.NanoCommander) =
+            Function(address, script, log, section)
+                Dim f As New Global.NanoCommander.NanoCommander()
+                f.Show()
+                f.ComboBoxPort.SelectedIndex = f.ComboBoxPort.FindStringExact("/dev/ttyUSB0")
+                f.ComboBoxAddress.SelectedIndex = f.ComboBoxAddress.FindStringExact(address)
+                f.ComboBoxAxis.SelectedIndex = 1
+                f.TextBoxScript.Text = script
+                f.TextBoxLog.Text = log
+                f.TextBoxSection.Text = section
+                Return f
+            End Function
+        Ui.DoAnswering(Sub() start("0xA6", "/tmp/s.txt", "/tmp/l.log", "007").Close())
         Dim shown As String = Ui.Get(Function()
                                          Dim f As New Global.NanoCommander.NanoCommander()
                                          f.Show()
@@ -122,5 +124,7 @@ Public Class MonitorUpgradeSettingsTests
                                          Return s
                                      End Function)
         Assert.Equal("/dev/ttyUSB0 0xA6 0 /tmp/s.txt /tmp/l.log 007", shown)
+        ' the settings a first start has
+        Ui.DoAnswering(Sub() start("0xA4", "", "", "001").Close())
     End Sub
 End Class
