@@ -97,8 +97,8 @@ Partial Public Class NanoCommander
             If Reply IsNot Nothing Then Array.Copy(ActReply, Reply, ReplyCount)
 
             EndTime = DateTime.Now
-            ' The status comes from bytes 3-4 and the ADC value from byte 4.
-            Dim ReplyStatus As Int16 = CommToInt16(ActReply, 3)
+            ' The position comes from bytes 2-3 and the ADC value from byte 4.
+            Dim ReplyStatus As Int16 = CommToInt16(ActReply, 2)
             Dim ReplyAdc As Byte = ActReply(4)
             ' ProcessReply writes to form controls, so it is skipped when called from a worker
             ' thread.
@@ -172,7 +172,7 @@ Partial Public Class NanoCommander
             TextBoxCommand.Text = CommandValue
 
         Else
-            Dim pos As Int16 = CommToInt16(Reply, 3)
+            Dim pos As Int16 = CommToInt16(Reply, 2)
             Dim adc As Byte = Reply(4)
 
             TextBoxPosition.Text = pos.ToString()
@@ -461,9 +461,9 @@ Partial Public Class NanoCommander
             v = ReadAdc(True)
             Me.InfoBox.Text = Me.InfoBox.Text & vbCrLf & "ADC1: " & v.ToString
             Dim ind As Integer
-            ' Finds the first "ADC1: " in the box and colors 10 characters from there when the
-            ' reading is zero.
-            ind = Me.InfoBox.Text.IndexOf("ADC1: ")
+            ' Finds the last "ADC1: " in the box, the one just added, and colors 10 characters from
+            ' there when the reading is zero.
+            ind = Me.InfoBox.Text.LastIndexOf("ADC1: ")
             If (v = 0) Then
                 Me.InfoBox.SelectionStart = ind
                 Me.InfoBox.SelectionLength = 10

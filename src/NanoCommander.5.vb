@@ -39,8 +39,11 @@ Partial Public Class NanoCommander
         ReadInfo()
     End Sub
     Private Sub ProcessAddress()
-        ' Only the low byte counts. For example, "1A4" parses to 0x1A4 and is kept as A4.
-        Dim NewAddress As Byte = CByte(Convert.ToInt32(ComboBoxAddress.Text, 16) And 255)
+        ' Only the low byte counts. For example, "1A4" parses to 0x1A4 and is kept as A4. Text that
+        ' is no hex number yet, such as an emptied box, keeps the address.
+        Dim Parsed As Integer
+        If Not Integer.TryParse(ComboBoxAddress.Text.Replace("0x", ""), Globalization.NumberStyles.HexNumber, Nothing, Parsed) Then Exit Sub
+        Dim NewAddress As Byte = CByte(Parsed And 255)
         If Not (Comm.addr = NewAddress) Then
             Comm.addr = NewAddress
             ' Address 0 is never kept. It becomes A4 after the compare, so the shown text changes
@@ -414,8 +417,8 @@ Partial Public Class NanoCommander
         ' An idle value that does not parse is logged as 0.
         Double.TryParse(InputBox("Idle current", "Insert value of", "0.0"), idleCurrent)
 
-        LogFileWrite(activeCurrent.ToString, True)
-        LogFileWrite(idleCurrent.ToString, addComma)
+        LogFileWrite(activeCurrent.ToString(Globalization.CultureInfo.InvariantCulture), True)
+        LogFileWrite(idleCurrent.ToString(Globalization.CultureInfo.InvariantCulture), addComma)
     End Sub
 
     Private Sub AngleMeasurementTest(Optional ByVal addComma As Boolean = True)

@@ -224,9 +224,9 @@ Partial Public Class NanoCommander
                                                 Else
                                                     If ShowRawFrequency And CheckIfVarIsFloat(CInt(logwords(i))) Then
                                                         If CDbl(logwords(i)) = 4 Or CDbl(logwords(i)) = 13 Then
-                                                            logstring = logstring & CommToRealfloat100(resp, CByte(6 + varIndex * 2)).ToString()
+                                                            logstring = logstring & CommToRealfloat100(resp, CByte(6 + varIndex * 2)).ToString(Globalization.CultureInfo.InvariantCulture)
                                                         Else
-                                                            logstring = logstring & CommTofloat100(resp, CByte(6 + varIndex * 2)).ToString()
+                                                            logstring = logstring & CommTofloat100(resp, CByte(6 + varIndex * 2)).ToString(Globalization.CultureInfo.InvariantCulture)
                                                         End If
                                                     Else
                                                         ' With raw frequency on, variables 44 and 45 are

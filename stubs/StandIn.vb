@@ -298,13 +298,16 @@ Module StandIn
         If LastCommand(0) = 248 Then ax = 0
         r(0) = If(Refused, &HFF, LastCommand(0))
         r(1) = LastCommand(1)
+        ' Bytes 2-3 carry the open-loop command or the position, byte 4 the ADC (variable 4 in 8
+        ' bits); a shutter board (application 2.4) reports its status at byte 2 instead.
         If OpenLoop Then
             Put16(r, 2, Command(ax))
-            r(4) = CByte(Vars(4) And 255)
-        Else
+        ElseIf App(0) = 2 And App(1) = 4 Then
             r(2) = Status()
-            Put16(r, 3, Position(ax))
+        Else
+            Put16(r, 2, Position(ax))
         End If
+        r(4) = CByte((Vars(4) >> 2) And 255)
         r(5) = CByte(If(Commander, 1, 0) Or If(Resolution(ax), 4, 0) Or If(Enabled(0), 2, 0) Or If(Enabled(1), &H20, 0))
         If LastCommand(0) = 19 Then
             Array.Copy(Version, 0, r, 6, 4)

@@ -24,6 +24,10 @@ Public Class MainWindowTests
         Assert.StartsWith("No answer from device at address 0xA4", Ui.Answer())
         Assert.Equal("0xA4", Ui.Get(Function() Main.ComboBoxAddress.Text))
         Assert.Contains("Controller not detected", Ui.Info())
+        ' an emptied box keeps the address
+        Ui.Do(Sub() Main.ComboBoxAddress.Text = "")
+        Ui.Post(Sub() Main.ButtonInfo.PerformClick())
+        Assert.StartsWith("No answer from device at address 0xA4", Ui.Answer())
     End Sub
 
     <Fact>
@@ -58,7 +62,7 @@ Public Class MainWindowTests
         Ui.Connect()
         Ui.Click(Main.ButtonGraduate)
         Assert.Equal("1000", Ui.Get(Function() Main.TextBoxPosition.Text))
-        Assert.Equal("232", Ui.Get(Function() Main.TextBoxAdc.Text))
+        Assert.Equal("128", Ui.Get(Function() Main.TextBoxAdc.Text))
         Ui.Click(Main.ButtonCalibrate)
         Assert.Equal("1000", Ui.Get(Function() Main.TextBoxPosition.Text))
     End Sub
@@ -113,7 +117,7 @@ Public Class MainWindowTests
         Assert.StartsWith("Logging start: ", lines(0))
         Assert.Equal("Adapter: 1.0.2.0  Controller: 1.3.0.7  SN: 10203040  Application: 1.0", lines(1))
         Assert.StartsWith("    Motor SN  Time", lines(2))
-        Assert.Matches("graduate\(36\) +0 +0 +1000 232$", lines(3))
+        Assert.Matches("graduate\(36\) +0 +0 +1000 128$", lines(3))
         Assert.StartsWith("Logging end: ", lines(4))
         ' an existing file: No appends, Cancel does not start
         Ui.Post(Sub() Main.ButtonLog.PerformClick())

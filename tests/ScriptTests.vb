@@ -35,9 +35,9 @@ Public Class ScriptTests
         Assert.Equal("28", Ui.Get(Function() Main.TextBoxScriptProgress.Text))
         Ui.Click(Main.ButtonLog)
         Dim lines() As String = IO.File.ReadAllLines(log).Skip(3).Select(Function(l) System.Text.RegularExpressions.Regex.Replace(l.Substring(Math.Min(36, l.Length)), " +", " ")).ToArray()
-        Assert.Equal({"A4 setposition(11) 0 0 0 0", "A4 move(1) 0 10 10 10", "A4 move(1) 0 10 20 20", "A4 move(1) 0 10 30 30", "A4 move(1) 0 10 40 40",
-                      "A4 move(1) 0 10 50 50", "A4 move(1) 0 10 60 60", "A4 move(1) 0 7 67 67", "A4 move(1) 0 1 68 68", "A4 move(1) 0 1 69 69", "A4 moveto(2) 1 300 300 44", "A4 openloop(7) 0 100 69 69",
-                      "A4 invalid 0 112No answer from device at address 0xA4", "70 saveparamaters(13) 0 0 5 5", "70 moveto(2) 0 5 5 5", "70 home(4) 0 0 0 0"}, lines.Take(16).ToArray())
+        Assert.Equal({"A4 setposition(11) 0 0 0 128", "A4 move(1) 0 10 10 128", "A4 move(1) 0 10 20 128", "A4 move(1) 0 10 30 128", "A4 move(1) 0 10 40 128",
+                      "A4 move(1) 0 10 50 128", "A4 move(1) 0 10 60 128", "A4 move(1) 0 7 67 128", "A4 move(1) 0 1 68 128", "A4 move(1) 0 1 69 128", "A4 moveto(2) 1 300 300 128", "A4 openloop(7) 0 100 69 128",
+                      "A4 invalid 0 112No answer from device at address 0xA4", "70 saveparamaters(13) 0 0 5 128", "70 moveto(2) 0 5 5 128", "70 home(4) 0 0 0 128"}, lines.Take(16).ToArray())
         Assert.Equal(17, lines.Length)
     End Sub
 
