@@ -46,7 +46,7 @@ Partial Public Class NanoCommander
                     ' nonzero slot before the first zero one; slot 10 only carries the current
                     ' line number for the progress display.
                     loopCount(10) = lineNo
-                    worker.ReportProgress(0, loopCount)
+                    worker.ReportProgress(0, loopCount.Clone())
                     If words.Count > 0 Then
                         ' A leading "#hex" word addresses this line to that board, e.g. "#1A"
                         ' gives address 26; a line holding only "#hex" makes it the default for
@@ -178,7 +178,7 @@ Partial Public Class NanoCommander
                                         ' The raw line is re-read because the word split drops
                                         ' spacing and limits the word count, and the braces must
                                         ' survive.
-                                        Dim start As Integer = script(lineNo - 1L).IndexOf("log ")
+                                        Dim start As Integer = script(lineNo - 1L).IndexOf("log ", StringComparison.OrdinalIgnoreCase)
                                         ' Pieces alternate between text and brace contents; any
                                         ' piece that is numeric is taken as a variable id, braced
                                         ' or not. Example: "log a{3}b{7}" sends B,3,7,0,0,0, and
@@ -286,8 +286,9 @@ Partial Public Class NanoCommander
                                             i += 1
                                         End While
                                         ' Pushes the loop onto the first free slot; loopLineNo
-                                        ' holds the first body line.
-                                        loopCount(i) = CLng(words(1))
+                                        ' holds the first body line. A count below 1 counts as 1,
+                                        ' since such a slot looks free to endrepeat.
+                                        loopCount(i) = Math.Max(CLng(words(1)), 1)
                                         loopLineNo(i) = lineNo
                                     Case "repeatvar"
                                         If words.Count <> 2 Then Throw New ArgumentException("Wrong number of arguments")
@@ -298,7 +299,7 @@ Partial Public Class NanoCommander
                                         ' The count comes from script variable slot 0-9, as filled
                                         ' by getvar.
                                         Dim loops As Int64 = ScriptVar(Convert.ToInt16(words(1)))
-                                        loopCount(i) = loops
+                                        loopCount(i) = Math.Max(loops, 1)
                                         loopLineNo(i) = lineNo
                                     Case "endrepeat"
                                         If words.Count <> 1 Then Throw New ArgumentException("Wrong number of arguments")
@@ -472,14 +473,16 @@ Partial Public Class NanoCommander
             Else
                 msg = "Script error in line " & lineNo.ToString & "." & Environment.NewLine & ex.Message
             End If
-            ' Closes the log so the file is not left open after a failed run.
-            If LogFile IsNot Nothing Then
+            ' Rethrowing makes the error reach RunWorkerCompleted through e.Error.
+            Throw New InvalidExpressionException(msg)
+        Finally
+            ' Closes the log this run opened, so the file is not left open after the run ends,
+            ' fails or is cancelled. The main window's log stays open.
+            If logFileName.Length > 0 And LogFile IsNot Nothing Then
                 LogFile.WriteLine()
                 LogFile.Close()
                 LogFile = Nothing
             End If
-            ' Rethrowing makes the error reach RunWorkerCompleted through e.Error.
-            Throw New InvalidExpressionException(msg)
         End Try
 
         ' Cancellation is only checked between lines, so a running delay or test finishes first.

@@ -39,6 +39,10 @@ Public Class ScriptTests
                       "A4 move(1) 0 10 50 128", "A4 move(1) 0 10 60 128", "A4 move(1) 0 7 67 128", "A4 move(1) 0 1 68 128", "A4 move(1) 0 1 69 128", "A4 moveto(2) 1 300 300 128", "A4 openloop(7) 0 100 69 128",
                       "A4 invalid 0 112No answer from device at address 0xA4", "70 saveparamaters(13) 0 0 5 128", "70 moveto(2) 0 5 5 128", "70 home(4) 0 0 0 128"}, lines.Take(16).ToArray())
         Assert.Equal(17, lines.Length)
+        ' a count of zero inside another loop leaves that loop its passes
+        Ui.Connect()
+        Run("repeat 2", "repeatvar 5", "move 1", "endrepeat", "endrepeat")
+        Assert.Equal("Finished", Outcome())
     End Sub
 
     <Fact>
@@ -62,6 +66,12 @@ Public Class ScriptTests
         Assert.Equal("2," & vbLf, IO.File.ReadAllText("10203040.csv"))
         Ui.WaitFor(Function() IO.File.Exists(Dir & "/arg.txt"))
         Assert.Equal(file, IO.File.ReadAllText(Dir & "/arg.txt").Trim())
+        ' a log the script leaves open is closed when it ends, so the next run opens it again
+        For Each pass In {1, 2}
+            Run("logopen " & Dir & "/left", "log x")
+            Assert.Equal("Finished", Outcome())
+        Next
+        Assert.Equal("x," & vbLf & "x," & vbLf, IO.File.ReadAllText(Dir & "/left.log"))
     End Sub
 
     <Fact>
@@ -91,6 +101,16 @@ Public Class ScriptTests
             Assert.Equal("Script error in line " & c.Item1.Length & "." & Environment.NewLine & c.Item2, Ui.Answer())
             Assert.Equal("Failure", Outcome())
         Next
+        ' the main window's log stays open through a script's error
+        Dim log As String = IO.Path.Combine(Dir, "main.log")
+        Ui.Do(Sub() Main.TextBoxLog.Text = log)
+        Ui.Click(Main.ButtonLog)
+        Run("moveto abc")
+        Ui.Answer()
+        Assert.Equal("Failure", Outcome())
+        Ui.Click(Main.ButtonGraduate)
+        Ui.Click(Main.ButtonLog)
+        Assert.Contains("graduate(36)", IO.File.ReadAllText(log))
         ' a g2 controller takes float variables
         Ui.Connect("version=2.0.0.1", "app=2.4")
         Run("setfvar 61 2.5")
