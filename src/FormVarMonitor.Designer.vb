@@ -222,7 +222,7 @@ Partial Class FormVarMonitor
         '
         'SaveFileDialog1
         '
-        Me.SaveFileDialog1.DefaultExt = "*.log"
+        Me.SaveFileDialog1.DefaultExt = "log"
         Me.SaveFileDialog1.OverwritePrompt = False
         Me.SaveFileDialog1.Title = "Save sampled data to"
         '

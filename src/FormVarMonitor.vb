@@ -198,20 +198,22 @@ Public Class FormVarMonitor
             BackgroundDelegateSetListItemValue = New SetListItemValue(AddressOf BackgroundDelegateSetListItemValueMethod)
 
             Comm = NanoCommander.Comm
+            RS08g2 = NanoCommander.GetRS08g2()
+            ButtonBrowseScript.Enabled = False
 
             ' Run the background routine asyncronously
             BackgroundWorker.RunWorkerAsync(names)
         Else
-            ' This only sets the cancel flag. The current pass over all commands still finishes.
+            ' This only sets the cancel flag. The current pass over all commands still finishes, so
+            ' Start waits, and the log stays open, until RunWorkerCompleted.
             BackgroundWorker.CancelAsync()  ' it does not kill immediately background worker will see the "cancel" flag on his turn inidicating that he needs to stop
             bStartSample.Text = "Start sampling"
-            LogFileClose()
+            bStartSample.Enabled = False
         End If
         ' The log settings stay locked while sampling, because the file is opened only at start.
         cbLogging.Enabled = (bStartSample.Text = "Start sampling")
         TextBoxLogFilename.Enabled = cbLogging.Enabled
         bSelectLogFile.Enabled = cbLogging.Enabled
-        RS08g2 = NanoCommander.GetRS08g2()
 
     End Sub
 
@@ -399,6 +401,14 @@ Public Class FormVarMonitor
             bStartSample.Text = "Start sampling [Error!]"
         End If
 
+    End Sub
+
+    ' The worker has stopped or failed: its last row is in the log, which closes now, and the
+    ' variable list it sampled may change again.
+    Private Sub BackgroundWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker.RunWorkerCompleted
+        LogFileClose()
+        bStartSample.Enabled = True
+        ButtonBrowseScript.Enabled = True
     End Sub
 
     ' Delegate to execute command on backgound worker thread

@@ -134,7 +134,7 @@ Public Class frmFWupgrade
                 If ((rx(0) = &H23) And (rx(1) = &H45) And (rx(2) = &H45)) Then Exit For
             End If
         Next
-        If (i >= 4) Then
+        If (i > 4) Then
             lblBoloStatus.Text = "Failed on Bolo FW operation!"
             lblBoloStatus.Update()
             Return 0
@@ -324,6 +324,8 @@ begin:
         lblVerionInfo.Update()
         If (True = StartProgramSequence) Then
         Else
+            ' A failed sequence returns with the firmware file still open.
+            If reader IsNot Nothing Then reader.Close()
         End If
         lblBoloStatus.Update()
         btnClose.Enabled = True

@@ -37,6 +37,8 @@ Public Class MonitorUpgradeSettingsTests
         Ui.WaitFor(Function() m.bStartSample.Text Like "Stop sampling [[]*ms]")
         Ui.WaitFor(Function() m.ListView1.Items(0).SubItems(2).Text = "512")
         Assert.Equal("512 400 0 0", Ui.Get(Function() String.Join(" ", m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))))
+        ' the list the worker samples stays while it runs
+        Assert.False(Ui.Get(Function() m.ButtonBrowseScript.Enabled))
         Ui.Click(Main.ButtonShutterClose)
         Ui.Click(Main.ButtonOpenCalibrate)
         Ui.Click(m.bStartSample)
@@ -53,6 +55,14 @@ Public Class MonitorUpgradeSettingsTests
         ' a lost link stops sampling
         Ui.Do(Sub() m.cbLogging.Checked = False)
         Ui.Click(m.bStartSample)
+        ' Stop and at once Start again: Start comes back when the worker's last pass has ended
+        Ui.Do(Sub()
+                  m.bStartSample.PerformClick()
+                  m.bStartSample.PerformClick()
+              End Sub)
+        Ui.WaitFor(Function() m.bStartSample.Enabled)
+        Ui.Click(m.bStartSample)
+        Ui.WaitFor(Function() m.bStartSample.Text Like "Stop sampling [[]*ms]")
         Ui.Device("address=70")
         Ui.WaitFor(Function() m.bStartSample.Text = "Start sampling [Error!]")
     End Sub
