@@ -29,7 +29,7 @@ Partial Class FormVarMonitor
         Me.bSelectLogFile = New System.Windows.Forms.Button
         Me.TextBoxLogFilename = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
-        Me.ButtonBrowseScript = New System.Windows.Forms.Button
+        Me.ButtonBrowseVarList = New System.Windows.Forms.Button
         Me.TextBoxVarListFile = New System.Windows.Forms.TextBox
         Me.Label10 = New System.Windows.Forms.Label
         Me.ListView1 = New System.Windows.Forms.ListView
@@ -51,7 +51,7 @@ Partial Class FormVarMonitor
         Me.Panel1.Controls.Add(Me.bSelectLogFile)
         Me.Panel1.Controls.Add(Me.TextBoxLogFilename)
         Me.Panel1.Controls.Add(Me.Label1)
-        Me.Panel1.Controls.Add(Me.ButtonBrowseScript)
+        Me.Panel1.Controls.Add(Me.ButtonBrowseVarList)
         Me.Panel1.Controls.Add(Me.TextBoxVarListFile)
         Me.Panel1.Controls.Add(Me.Label10)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
@@ -157,16 +157,16 @@ Partial Class FormVarMonitor
         Me.Label1.TabIndex = 18
         Me.Label1.Text = "Logfile:"
         '
-        'ButtonBrowseScript
+        'ButtonBrowseVarList
         '
-        Me.ButtonBrowseScript.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.ButtonBrowseScript.Location = New System.Drawing.Point(311, 8)
-        Me.ButtonBrowseScript.Margin = New System.Windows.Forms.Padding(2)
-        Me.ButtonBrowseScript.Name = "ButtonBrowseScript"
-        Me.ButtonBrowseScript.Size = New System.Drawing.Size(87, 23)
-        Me.ButtonBrowseScript.TabIndex = 16
-        Me.ButtonBrowseScript.Text = "Browse"
-        Me.ButtonBrowseScript.UseVisualStyleBackColor = True
+        Me.ButtonBrowseVarList.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.ButtonBrowseVarList.Location = New System.Drawing.Point(311, 8)
+        Me.ButtonBrowseVarList.Margin = New System.Windows.Forms.Padding(2)
+        Me.ButtonBrowseVarList.Name = "ButtonBrowseVarList"
+        Me.ButtonBrowseVarList.Size = New System.Drawing.Size(87, 23)
+        Me.ButtonBrowseVarList.TabIndex = 16
+        Me.ButtonBrowseVarList.Text = "Browse"
+        Me.ButtonBrowseVarList.UseVisualStyleBackColor = True
         '
         'TextBoxVarListFile
         '
@@ -256,7 +256,7 @@ Partial Class FormVarMonitor
     Friend WithEvents VarNumber As System.Windows.Forms.ColumnHeader
     Friend WithEvents VarName As System.Windows.Forms.ColumnHeader
     Friend WithEvents VarValue As System.Windows.Forms.ColumnHeader
-    Friend WithEvents ButtonBrowseScript As System.Windows.Forms.Button
+    Friend WithEvents ButtonBrowseVarList As System.Windows.Forms.Button
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents TextBoxVarListFile As System.Windows.Forms.TextBox
     Friend WithEvents OpenFileDialogVarList As System.Windows.Forms.OpenFileDialog

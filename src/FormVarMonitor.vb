@@ -62,14 +62,14 @@ Public Class FormVarMonitor
 
     End Sub
 
-    Private Sub ButtonBrowseScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowseScript.Click
+    Private Sub ButtonBrowseScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowseVarList.Click
         If OpenFileDialogVarList.ShowDialog() = Windows.Forms.DialogResult.OK Then
             TextBoxVarListFile.Text = OpenFileDialogVarList.FileName
             LoadVarTable(TextBoxVarListFile.Text)
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSelectLogFile.Click
+    Private Sub bSelectLogFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSelectLogFile.Click
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             TextBoxLogFilename.Text = SaveFileDialog1.FileName
         End If
@@ -173,7 +173,7 @@ Public Class FormVarMonitor
     End Sub
 
     'When pressing Start/Stop Sample button
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bStartSample.Click
+    Private Sub bStartSample_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bStartSample.Click
 
         ' The button text doubles as the running state. Contains is used because the text gains
         ' suffixes such as "[25ms]" or "[Error!]".
@@ -199,7 +199,7 @@ Public Class FormVarMonitor
 
             Comm = NanoCommander.Comm
             RS08g2 = NanoCommander.GetRS08g2()
-            ButtonBrowseScript.Enabled = False
+            ButtonBrowseVarList.Enabled = False
 
             ' Run the background routine asyncronously
             BackgroundWorker.RunWorkerAsync(names)
@@ -408,7 +408,7 @@ Public Class FormVarMonitor
     Private Sub BackgroundWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker.RunWorkerCompleted
         LogFileClose()
         bStartSample.Enabled = True
-        ButtonBrowseScript.Enabled = True
+        ButtonBrowseVarList.Enabled = True
     End Sub
 
     ' Delegate to execute command on backgound worker thread

@@ -98,7 +98,7 @@ Partial Public Class NanoCommander
 
             EndTime = DateTime.Now
             ' The position comes from bytes 2-3 and the ADC value from byte 4.
-            Dim ReplyStatus As Int16 = CommToInt16(ActReply, 2)
+            Dim ReplyPosition As Int16 = CommToInt16(ActReply, 2)
             Dim ReplyAdc As Byte = ActReply(4)
             ' ProcessReply writes to form controls, so it is skipped when called from a worker
             ' thread.
@@ -106,7 +106,7 @@ Partial Public Class NanoCommander
                 ProcessReply(ActReply)
             End If
             If WriteLog And EnableLog Then
-                LogFile.WriteLine(FormatCommand(StartTime, EndTime, command, axis, parameter) & Format(ReplyStatus, "").PadLeft(9) & Format(ReplyAdc, "").PadLeft(4))
+                LogFile.WriteLine(FormatCommand(StartTime, EndTime, command, axis, parameter) & Format(ReplyPosition, "").PadLeft(9) & Format(ReplyAdc, "").PadLeft(4))
             End If
         Catch ex As Exception
             EndTime = DateTime.Now
@@ -208,7 +208,7 @@ Partial Public Class NanoCommander
     End Sub
 
     Private Sub NanoCommander_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' These keys must match the GetSetting calls in Form1_Load.
+        ' These keys must match the GetSetting calls in NanoCommander_Load.
         SaveSetting("NanoCommander", "Startup", "Layout", CurrentLayout)
         SaveSetting("NanoCommander", "Startup", "Port", ComboBoxPort.Text)
         SaveSetting("NanoCommander", "Startup", "Address", ComboBoxAddress.Text)
@@ -259,7 +259,7 @@ Partial Public Class NanoCommander
         Return FirstOk
     End Function
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub NanoCommander_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim FirstOk As Integer
 
         Me.ContextMenuStrip1.Items.Clear()
@@ -271,7 +271,7 @@ Partial Public Class NanoCommander
         CurrentLayout = GetSetting("NanoCommander", "Startup", "Layout")
         ValidateCurrentLayout()
 
-        LayoutDialog1()
+        LayoutDialog()
         Dim String1 As String
 
         FormVarMonitor.Visible = True
@@ -395,12 +395,12 @@ Partial Public Class NanoCommander
             Exit Sub
         End Try
 
-        Dim AdapterVersionStr As String
+        Dim VersionStr As String
 
-        AdapterVersionStr = Format(AdapterVersion(0), "") & "." & Format(AdapterVersion(1), "") & "." & Format(AdapterVersion(2), "") & "." & Format(AdapterVersion(3), "")
-        LogStr = "Adapter: " & AdapterVersionStr
+        VersionStr = Format(AdapterVersion(0), "") & "." & Format(AdapterVersion(1), "") & "." & Format(AdapterVersion(2), "") & "." & Format(AdapterVersion(3), "")
+        LogStr = "Adapter: " & VersionStr
 
-        InfoBox.Text = "Adapter version:    " & AdapterVersionStr
+        InfoBox.Text = "Adapter version:    " & VersionStr
 
         Dim Reply() As Byte
         Dim AppVersion() As Byte
@@ -416,16 +416,16 @@ Partial Public Class NanoCommander
             Exit Sub
         End Try
 
-        AdapterVersionStr = Format(ControllerVersion(0), "") & "." & Format(ControllerVersion(1), "") & "." & Format(ControllerVersion(2), "") & "." & Format(ControllerVersion(3), "")
+        VersionStr = Format(ControllerVersion(0), "") & "." & Format(ControllerVersion(1), "") & "." & Format(ControllerVersion(2), "") & "." & Format(ControllerVersion(3), "")
         ADC8Bit = False
-        If (AdapterVersionStr = "1.1.1.1") Then ADC8Bit = True
+        If (VersionStr = "1.1.1.1") Then ADC8Bit = True
 
-        LogStr = LogStr & "  Controller: " & AdapterVersionStr
-        InfoBox.Text = InfoBox.Text + vbCrLf & "Controller version: " & AdapterVersionStr
+        LogStr = LogStr & "  Controller: " & VersionStr
+        InfoBox.Text = InfoBox.Text + vbCrLf & "Controller version: " & VersionStr
         ' Serial is shown as at least 8 digits, zero-padded.
-        AdapterVersionStr = Serial.ToString("D8")
-        LogStr = LogStr & "  SN: " & AdapterVersionStr
-        InfoBox.Text = InfoBox.Text + vbCrLf & "Controller SN:      " & AdapterVersionStr
+        VersionStr = Serial.ToString("D8")
+        LogStr = LogStr & "  SN: " & VersionStr
+        InfoBox.Text = InfoBox.Text + vbCrLf & "Controller SN:      " & VersionStr
 
         Application = Format(AppVersion(0), "") & "." & Format(AppVersion(1), "")
         LogStr = LogStr & "  Application: " & Application
@@ -631,10 +631,10 @@ Partial Public Class NanoCommander
         If GetLayoutItem(CurrentLayout, "Application", NewLayout) = NewLayout Then Exit Sub
         CurrentLayout = NewLayout
         ValidateCurrentLayout()
-        LayoutDialog1()
+        LayoutDialog()
     End Sub
 
-    Private Sub LayoutDialog1()
+    Private Sub LayoutDialog()
         Try
             For Each c As Control In Me.Controls
                 c.Visible = False
@@ -760,7 +760,7 @@ Partial Public Class NanoCommander
         End Try
     End Sub
 
-    Private Sub ComboBox1_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxPort.DropDown
+    Private Sub ComboBoxPort_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxPort.DropDown
         Dim ActSelect As String
         ActSelect = ComboBoxPort.Text
         Me.ComboBoxPort.Items.Clear()

@@ -11,7 +11,7 @@ Partial Public Class NanoCommander
 #Region "Fields"
 #End Region
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxPort.SelectedIndexChanged, bReconnect.Click
+    Private Sub ComboBoxPort_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxPort.SelectedIndexChanged, bReconnect.Click
         ' Failure reporting follows Initialized, so events raised during startup run with it off.
         ReportFailureEnabled = Initialized
         Comm.comname = ComboBoxPort.Text
@@ -118,7 +118,7 @@ Partial Public Class NanoCommander
         End If
     End Sub
 
-    Private Sub TrackBarCommand_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarOpenLoopCommand.Scroll
+    Private Sub TrackBarOpenLoopCommand_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBarOpenLoopCommand.Scroll
         If (Not ProcessingOpenLoopCommand) Then
             ProcessOpenLoopCommand(TrackBarOpenLoopCommand.Value)
         End If

@@ -8,7 +8,7 @@ Partial Public Class NanoCommander
     Private Sub BackgroundWorkerScript_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerScript.DoWork
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         Dim script As String() = e.Argument
-        Dim adcbyte As Byte = 0
+        Dim defaultPort As Byte = 0
         Dim port As Byte
         Dim origaddr As Byte = Comm.addr
         Dim newaddr As Byte = origaddr
@@ -65,7 +65,7 @@ Partial Public Class NanoCommander
                         If words.Count > 0 Then
                             ' The port defaults to the one set by the axis command; a "$n" second
                             ' word overrides it for this line only.
-                            port = adcbyte
+                            port = defaultPort
                             If words.Count >= 2 Then
                                 If words(1)(0) = "$"c Then
                                     port = CByte(words(1).Substring(1))
@@ -278,7 +278,7 @@ Partial Public Class NanoCommander
                                         If CDbl(words(1)) <> 0 Then Throw New ArgumentException("Wrong argument value")
                                         ' Only 0 is accepted, so the default port for later lines
                                         ' is 0.
-                                        adcbyte = CByte(words(1))
+                                        defaultPort = CByte(words(1))
                                     Case "repeat"
                                         If words.Count <> 2 Then Throw New ArgumentException("Wrong number of arguments")
                                         Dim i As Int64 = 0

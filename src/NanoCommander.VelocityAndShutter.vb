@@ -9,7 +9,7 @@ Partial Public Class NanoCommander
 
     Private Sub VelocityTest(ByVal Pwm As Double, Optional ByVal FromThread As Boolean = False)
         Dim CMD_GetPwm() As Byte = {&H42, &H0, &H1, &HA, &HC}
-        Dim CMD_GetStatus(16) As Byte
+        Dim CMD_GetPwmResp(16) As Byte
 
         Dim WriteLogTmp As Boolean = WriteLog
         Dim StartTime, EndTime As DateTime
@@ -21,15 +21,15 @@ Partial Public Class NanoCommander
 
         StartTime = DateTime.Now
 
-        ExecuteExtendedCommand(CMD_GetPwm, 5, CMD_GetStatus, 16, FromThread)
-        PeriodVelOpen = CommToInt16(CMD_GetStatus, &HA)
+        ExecuteExtendedCommand(CMD_GetPwm, 5, CMD_GetPwmResp, 16, FromThread)
+        PeriodVelOpen = CommToInt16(CMD_GetPwmResp, &HA)
         'Close
         ExecuteStandardCommand(&H19, 0, 100, FromThread)
         'Loosen the shutter
         ExecuteStandardCommand(&H7, 0, Pwm / 100 * PeriodVelOpen, FromThread)
         'Monitor velocity
-        ExecuteExtendedCommand(CMD_GetPwm, 5, CMD_GetStatus, 16, FromThread)
-        period = CommToInt16(CMD_GetStatus, &HC)
+        ExecuteExtendedCommand(CMD_GetPwm, 5, CMD_GetPwmResp, 16, FromThread)
+        period = CommToInt16(CMD_GetPwmResp, &HC)
         Try
             'Open
             ExecuteStandardCommand(&H2, 0, IIf(Pwm > 0, 180, 0), True)
@@ -63,8 +63,8 @@ Partial Public Class NanoCommander
         If FromThread = False Then
             ' Controls may only be touched from the UI thread, so the display is updated only when
             ' not called from a worker.
-            TextBoxPosition.Text = CommToInt16(CMD_GetStatus, 2).ToString
-            TextBoxAdc.Text = CMD_GetStatus(4)
+            TextBoxPosition.Text = CommToInt16(CMD_GetPwmResp, 2).ToString
+            TextBoxAdc.Text = CMD_GetPwmResp(4)
             TextBoxVelocity.Text = sVelocityClose
         End If
 
@@ -189,7 +189,7 @@ Partial Public Class NanoCommander
         Return False
     End Function
 
-    Private Sub ButtonTest1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTestPlus.Click
+    Private Sub ButtonTestPlus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTestPlus.Click
         ' The count is reset first, so an analysis after this button sees only this one run.
         NVelTests = 0
         ' Application "2.4" uses the edge-timed test, and anything else uses the period-based
@@ -201,7 +201,7 @@ Partial Public Class NanoCommander
         End If
     End Sub
 
-    Private Sub ButtonTest2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTestMinus.Click
+    Private Sub ButtonTestMinus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonTestMinus.Click
         NVelTests = 0
         If RequiredApplication = "2.4" Then
             Edge2sVelocityTest(-NumericUpDownPwm.Value)
@@ -305,7 +305,7 @@ Partial Public Class NanoCommander
 
     Private Sub ContextMenuStrip1_ItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.ItemClicked
         CurrentLayout = e.ClickedItem.Text
-        LayoutDialog1()
+        LayoutDialog()
     End Sub
 
     Private Sub ButtonOpenCalibrate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOpenCalibrate.Click

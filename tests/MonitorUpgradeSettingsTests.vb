@@ -12,12 +12,12 @@ Public Class MonitorUpgradeSettingsTests
         Dim m = Monitor()
         Dim file As String = IO.Path.Combine(Dir, "preset.nvf")
         IO.File.WriteAllLines(file, {"; a comment", "", "20 = Speed", "  12=Period"})
-        Ui.Post(Sub() m.ButtonBrowseScript.PerformClick())
+        Ui.Post(Sub() m.ButtonBrowseVarList.PerformClick())
         Ui.Answer(Input:=file)
         Ui.WaitFor(Function() m.ListView1.Items.Count = 2)
         Assert.Equal("20 Speed 12 Period", Ui.Get(Function() String.Join(" ", m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(1).Text))))
         ' the shipped preset again
-        Ui.Post(Sub() m.ButtonBrowseScript.PerformClick())
+        Ui.Post(Sub() m.ButtonBrowseVarList.PerformClick())
         Ui.Answer(Input:=IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "var_list.nvf"))
         Ui.WaitFor(Function() m.ListView1.Items.Count = 4)
     End Sub
@@ -38,7 +38,7 @@ Public Class MonitorUpgradeSettingsTests
         Ui.WaitFor(Function() m.ListView1.Items(0).SubItems(2).Text = "512")
         Assert.Equal("512 400 0 0", Ui.Get(Function() String.Join(" ", m.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))))
         ' the list the worker samples stays while it runs
-        Assert.False(Ui.Get(Function() m.ButtonBrowseScript.Enabled))
+        Assert.False(Ui.Get(Function() m.ButtonBrowseVarList.Enabled))
         Ui.Click(Main.ButtonShutterClose)
         Ui.Click(Main.ButtonOpenCalibrate)
         Ui.Click(m.bStartSample)
