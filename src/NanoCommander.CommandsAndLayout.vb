@@ -133,7 +133,7 @@ Partial Public Class NanoCommander
             Dim status As Byte = Reply(5)
 
             If PanelControl.Visible Then
-                ButtonCommander.Checked = (status And 1) <> 0
+                ButtonCommander.Checked = (status And STATUS_CONTROL_SOURCE) <> 0
                 ButtonInputs.Checked = Not ButtonCommander.Checked
                 PanelEnable.Enabled = ButtonCommander.Checked
                 PanelResolution.Enabled = ButtonCommander.Checked
@@ -145,7 +145,7 @@ Partial Public Class NanoCommander
             ButtonDisable.Checked = Not ButtonEnable.Checked
 
             If PanelResolution.Visible Then
-                ButtonAB5.Checked = (status And 4) <> 0
+                ButtonAB5.Checked = (status And STATUS_RESOLUTION) <> 0
                 ButtonAB1.Checked = Not ButtonAB5.Checked
             End If
 
@@ -250,7 +250,7 @@ Partial Public Class NanoCommander
         Next
         ReturnStr = ""
         For i = 0 To ComboBoxPort.Items.Count - 1
-            ReturnStr = ReturnStr & ReportStr(i) & Chr(&HD) & Chr(&HA)
+            ReturnStr = ReturnStr & ReportStr(i) & vbCrLf
         Next
         MessageBox.Show(ReturnStr, "Ports Status", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
@@ -378,7 +378,7 @@ Partial Public Class NanoCommander
 
         ' Logging stays off for the whole routine. Every exit path must restore WriteLog, and the
         ' lines written here test OldEnableLog because WriteLog is now off.
-        Me.WriteLog = 0
+        Me.WriteLog = False
 
         Try
             Comm.AdapterVersion(AdapterVersion)

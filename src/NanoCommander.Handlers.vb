@@ -102,7 +102,7 @@ Partial Public Class NanoCommander
         End If
         ' V / 100 is floating-point division and CInt rounds half to even. For example, V=50 and
         ' Range=400 give 200, V=1 and Range=150 give 2, and V=3 and Range=150 give 4.
-        ExecuteStandardCommand(7, axis, CInt(V / 100 * Range), False, B, 0)
+        ExecuteStandardCommand(NANO_CMND_SETCMND, axis, CInt(V / 100 * Range), False, B, 0)
     End Sub
     Private Sub TextBoxOpenLoopCommand_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxOpenLoopCommand.KeyPress
         ' Enter is a control character, so it passes the filter and applies the value.
@@ -156,9 +156,9 @@ Partial Public Class NanoCommander
     Private Sub ButtonEnable_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonEnable.Click, ButtonDisable.Click
         Dim A() As Byte
         If ButtonEnable.Checked Then
-            Call ExecuteStandardCommand(17, axis, 1, False, A, 0)
+            Call ExecuteStandardCommand(NANO_CMND_ENABLE_MOTOR, axis, 1, False, A, 0)
         Else
-            Call ExecuteStandardCommand(17, axis, 0, False, A, 0)
+            Call ExecuteStandardCommand(NANO_CMND_ENABLE_MOTOR, axis, 0, False, A, 0)
         End If
     End Sub
     Private Sub SetFrequency()
@@ -170,7 +170,7 @@ Partial Public Class NanoCommander
         Frequency = Convert.ToUInt16(TextBoxFrequency.Text)
         ' Writes back the parsed value. For example, "007" becomes "7".
         TextBoxFrequency.Text = CStr(Frequency)
-        Call ExecuteStandardCommand(12, axis, CInt(Frequency), False, B, 0)
+        Call ExecuteStandardCommand(NANO_CMND_SETFREQ, axis, CInt(Frequency), False, B, 0)
     End Sub
     Private Sub IicCommand()
         Dim code As Byte
@@ -401,10 +401,10 @@ Partial Public Class NanoCommander
 
             For I As Integer = 1 To 15
                 Dim B() As Byte = Nothing
-                Call ExecuteStandardCommand(23, axis, 1, False, B, 0)
+                Call ExecuteStandardCommand(NANO_SET_SHUTTER, axis, 1, False, B, 0)
                 System.Threading.Thread.Sleep(200)
                 B = Nothing
-                Call ExecuteStandardCommand(23, axis, 0, False, B, 0)
+                Call ExecuteStandardCommand(NANO_SET_SHUTTER, axis, 0, False, B, 0)
                 System.Threading.Thread.Sleep(200)
 
             Next

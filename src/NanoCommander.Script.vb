@@ -370,13 +370,13 @@ Partial Public Class NanoCommander
                                         ' Any exception from the set command is ignored; success
                                         ' is judged by querying status at the new address.
                                         Try
-                                            ExecuteStandardCommand(CByte(59), CByte(0), CInt(words(1)), True, Nothing, 0)
+                                            ExecuteStandardCommand(NANO_CMND_SET_ADDRESS, 0, CInt(words(1)), True, Nothing, 0)
                                         Catch ex As Exception
                                         End Try
                                         Dim savedAddr = Comm.addr
                                         Comm.addr = CByte(words(1))
                                         Dim resp(3) As Byte
-                                        ExecuteStandardCommand(13, 0, 0, True, resp, 3)
+                                        ExecuteStandardCommand(NANO_CMND_SAVE_PARAMS, 0, 0, True, resp, 3)
                                         ' Status byte 2 equal to 1 from the new address means the
                                         ' change failed.
                                         If resp(2) = 1 Then MessageBox.Show("Failed to set new addr", "", MessageBoxButtons.OK)
@@ -528,12 +528,12 @@ Partial Public Class NanoCommander
 
     Private Sub ButtonGraduate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonGraduate.Click
         ' Graduates the form's current axis, not the port chosen by a script.
-        ExecuteStandardCommand(CByte(36), CByte(axis), CInt(0), False, Nothing, 0)
+        ExecuteStandardCommand(NANO_GRADUATE, axis, 0, False, Nothing, 0)
     End Sub
 
     Private Sub ButtonCalibrate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonCalibrate.Click
         ' Calibrates the form's current axis, not the port chosen by a script.
-        ExecuteStandardCommand(CByte(8), CByte(axis), CInt(0), False, Nothing, 0)
+        ExecuteStandardCommand(NANO_CMND_CALIBRATE, axis, 0, False, Nothing, 0)
     End Sub
 
 

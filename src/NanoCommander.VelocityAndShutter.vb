@@ -24,15 +24,15 @@ Partial Public Class NanoCommander
         ExecuteExtendedCommand(CMD_GetPwm, 5, CMD_GetPwmResp, 16, FromThread)
         PeriodVelOpen = CommToInt16(CMD_GetPwmResp, &HA)
         'Close
-        ExecuteStandardCommand(&H19, 0, 100, FromThread)
+        ExecuteStandardCommand(NANO_LIMIT_TIME, 0, 100, FromThread)
         'Loosen the shutter
-        ExecuteStandardCommand(&H7, 0, Pwm / 100 * PeriodVelOpen, FromThread)
+        ExecuteStandardCommand(NANO_CMND_SETCMND, 0, Pwm / 100 * PeriodVelOpen, FromThread)
         'Monitor velocity
         ExecuteExtendedCommand(CMD_GetPwm, 5, CMD_GetPwmResp, 16, FromThread)
         period = CommToInt16(CMD_GetPwmResp, &HC)
         Try
             'Open
-            ExecuteStandardCommand(&H2, 0, IIf(Pwm > 0, 180, 0), True)
+            ExecuteStandardCommand(NANO_CMND_MOVETO, 0, IIf(Pwm > 0, 180, 0), True)
         Catch ex As Exception
             ' If the open command throws, period is forced to 0, so the run is reported as "No
             ' motion" and stored with velocity -1.
@@ -94,7 +94,7 @@ Partial Public Class NanoCommander
         StartTime = DateTime.Now
 
         'Open
-        ExecuteStandardCommand(&H7, 0, Pwm / 100 * 30000, FromThread)
+        ExecuteStandardCommand(NANO_CMND_SETCMND, 0, Pwm / 100 * 30000, FromThread)
         ' The loop below stops as soon as the moving bit is clear, so the first poll has to come
         ' after the motion has begun.
         Thread.Sleep(50)
@@ -314,7 +314,7 @@ Partial Public Class NanoCommander
         Dim openvelocity As Int16
 
         FormVarMonitor.LogFileAdd(">> Calibrate", True)
-        ExecuteStandardCommand(&H8, axis, 0, False)
+        ExecuteStandardCommand(NANO_CMND_CALIBRATE, axis, 0, False)
         ' The stats are read only after this fixed wait. No status poll comes between the command
         ' and the read.
         Thread.Sleep(800)
@@ -394,7 +394,7 @@ Partial Public Class NanoCommander
         End If
 
         FormVarMonitor.LogFileAdd(">>" & b.Text, True)
-        ExecuteStandardCommand(&H17, axis, param, False)
+        ExecuteStandardCommand(NANO_SET_SHUTTER, axis, param, False)
         Dim ShutterStats(6) As Byte
 
         ' The status reply is read and shown only while the script worker is idle.

@@ -92,9 +92,6 @@ Public Class frmFWupgrade
         End If
     End Function
 
-    ''' <summary>
-    ''' The Boolean is returned through 0 and 1, so 0 means False and 1 means True.
-    ''' </summary>
     Private Function StartProgramSequence() As Boolean
         Dim tx() As Byte
         Dim rx(20) As Byte
@@ -115,13 +112,13 @@ Public Class frmFWupgrade
             If (Comm.SensAndRecived(tx, 2, rx, 6) = False) Then 'BootGet command
                 lblBoloStatus.Text = "Failed on Bolo command try!"
                 lblBoloStatus.Update()
-                Return 0
+                Return False
             End If
             ' The reply must match the bytes sent in the previous command.
             If ((rx(0) <> &H78) Or (rx(4) <> &H34) Or (rx(5) <> &H12)) Then
                 lblBoloStatus.Text = "Failed on Bolo command response!"
                 lblBoloStatus.Update()
-                Return 0
+                Return False
             End If
         End If
         Threading.Thread.Sleep(2000)
@@ -137,7 +134,7 @@ Public Class frmFWupgrade
         If (i > 4) Then
             lblBoloStatus.Text = "Failed on Bolo FW operation!"
             lblBoloStatus.Update()
-            Return 0
+            Return False
         End If
         ' ----------------fun with bolo's protocol FW start operation---------------
         '---------------padding section---------------------------
@@ -162,12 +159,12 @@ Public Class frmFWupgrade
         If (Comm.SensAndRecived(tx, 2, rx, 3) = False) Then
             lblBoloStatus.Text = "Failed on Bolo activation try!"
             lblBoloStatus.Update()
-            Return 0
+            Return False
         End If
         If ((rx(0) <> &H34) Or (rx(1) <> bhBinFileSize) Or (rx(2) <> blhBinFileSize)) Then
             lblBoloStatus.Text = "Failed on Bolo activation response!"
             lblBoloStatus.Update()
-            Return 0
+            Return False
         End If
         '---------preare read bin code to program section--------------------------
         fileStream = IO.File.OpenRead(binFile)
@@ -241,7 +238,7 @@ begin:
                 If (i3 > 4) Then
                     lblBoloStatus.Text = "Failed on Bolo packets send try!"
                     lblBoloStatus.Update()
-                    Return 0
+                    Return False
                 End If
                 Threading.Thread.Sleep(100)
                 GoTo begin
@@ -254,7 +251,7 @@ begin:
                 If (i1 > 4) Then
                     lblBoloStatus.Text = "Failed on Bolo packets send response!"
                     lblBoloStatus.Update()
-                    Return 0
+                    Return False
                 End If
                 Threading.Thread.Sleep(100)
                 GoTo begin
@@ -274,13 +271,13 @@ begin:
         If (Comm.SensAndRecived(tx, 2, rx, 3) = False) Then
             lblBoloStatus.Text = "Failed on Bolo crc try!"
             lblBoloStatus.Update()
-            Return 0
+            Return False
         End If
         ' The device must echo back both bytes of the whole-file CRC.
         If ((rx(0) <> &H67) Or (rx(1) <> bHighByte) Or (rx(2) <> bLowByte)) Then
             lblBoloStatus.Text = "Failed on Bolo crc response!"
             lblBoloStatus.Update()
-            Return 0
+            Return False
         End If
         ProgressBar1.Value = ProgressBar1.Maximum
 
@@ -299,12 +296,12 @@ begin:
             bNewFW = Comm.ControllerVersion(bMDev, bNewMD, bBLen)
         Catch ex As Exception
             lblBoloStatus.Text = "End"
-            Return 1
+            Return True
         End Try
         lblBoloStatus.Text = "Successfully completed"
         lblBoloStatus.Update()
         lblVerionInfo.Text = String.Format("Updated to RS08g2 FW: {0}.{1}.{2}.{3}", bMDev(0), bMDev(1), bMDev(2), bMDev(3))
-        Return 1
+        Return True
     End Function
 
     Private Sub btnSelectFile_Click(sender As Object, e As EventArgs) Handles btnSelectFile.Click
