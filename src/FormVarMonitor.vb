@@ -376,8 +376,7 @@ Public Class FormVarMonitor
                 ' Suppresses redraw while every row's value is rewritten.
                 ListView1.BeginUpdate()
 
-                Dim data As Integer() = New Integer(Math.Ceiling((ListView1.Items.Count / 5)) * 5 - 1) {}
-                data = CType(e.UserState(), Integer())
+                Dim data As Integer() = CType(e.UserState(), Integer())
                 For i As Integer = 0 To ListView1.Items.Count - 1
                     Me.Invoke(BackgroundDelegateSetListItemValue, New Object() {i, data(i).ToString()})
                 Next

@@ -6,11 +6,6 @@ Imports System.IO
 Partial Public Class NanoCommander
     Inherits System.Windows.Forms.Form
 
-#Region "General command fields"
-#End Region
-#Region "Fields"
-#End Region
-
     Private Sub ComboBoxPort_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxPort.SelectedIndexChanged, bReconnect.Click
         ' Failure reporting follows Initialized, so events raised during startup run with it off.
         ReportFailureEnabled = Initialized
@@ -48,7 +43,7 @@ Partial Public Class NanoCommander
             Comm.addr = NewAddress
             ' Address 0 is never kept. It becomes A4 after the compare, so the shown text changes
             ' to "0xA4".
-            If (Comm.addr = 0) Then Comm.addr = CByte(&HA4)
+            If (Comm.addr = 0) Then Comm.addr = &HA4
             ' Setting the text raises TextChanged and re-enters this routine. The text parses back
             ' to the same address, so the second pass stops at the compare. For example, 0xA4 is
             ' shown as "0xA4", which parses to A4 again.
@@ -386,8 +381,8 @@ Partial Public Class NanoCommander
 
     Private Sub ForceMeasurementTest(Optional ByVal addComma As Boolean = True)
 
-        LogFileWrite("2".ToString, True)
-        LogFileWrite("2".ToString, addComma)
+        LogFileWrite("2", True)
+        LogFileWrite("2", addComma)
     End Sub
 
     Private Sub CurrentMeasurementTest(Optional ByVal addComma As Boolean = True)
@@ -423,12 +418,10 @@ Partial Public Class NanoCommander
 
     Private Sub AngleMeasurementTest(Optional ByVal addComma As Boolean = True)
 
-        LogFileWrite("2".ToString, addComma)
+        LogFileWrite("2", addComma)
     End Sub
 
     Private Sub BladeStraightnessTest(Optional ByVal addComma As Boolean = True)
-        Dim straightness As Double = -1
-
-        LogFileWrite("2".ToString, addComma)
+        LogFileWrite("2", addComma)
     End Sub
 End Class

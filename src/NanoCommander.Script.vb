@@ -208,7 +208,7 @@ Partial Public Class NanoCommander
                                         ' Sends the 6-byte request and expects up to 16 response
                                         ' bytes, enough for five 2-byte values starting at offset
                                         ' 6.
-                                        Comm.ExecuteExtendedCommand(buffer, CByte(6), resp, 16, False)
+                                        Comm.ExecuteExtendedCommand(buffer, 6, resp, 16, False)
 
                                         varIndex = 0
 
@@ -325,7 +325,7 @@ Partial Public Class NanoCommander
                                                 Dim buffer1 As Byte() = New Byte(1) {CByte(AscW("B")), 0}
                                                 Dim resp(16) As Byte
                                                 buffer1(1) = Convert.ToByte(ifPars(1))
-                                                ExecuteExtendedCommand(buffer1, CByte(2), resp, 10, False)
+                                                ExecuteExtendedCommand(buffer1, 2, resp, 10, False)
                                                 Dim temp As Int16 = CommToInt16(resp, 6)
                                                 whileCondFailed = 1
                                                 Select Case compare
@@ -410,7 +410,6 @@ Partial Public Class NanoCommander
 
                                         If words.Count <> 2 Then Throw New ArgumentException("Wrong number of arguments")
                                         If CDbl(words(1)) < -100 Or CDbl(words(1)) > 100 Then Throw New ArgumentException("Wrong argument value")
-                                        Dim buffer As Double() = New Double(3) {}
                                         ' Boards requiring application 2.4 use the Edge2s velocity
                                         ' test.
                                         If RequiredApplication = "2.4" Then
@@ -421,9 +420,9 @@ Partial Public Class NanoCommander
 
                                     Case "velocitytestanalysis"
                                         If VelocityTestAnalysis() Then
-                                            Dim result As DialogResult = MessageBox.Show("Passed", "", MessageBoxButtons.OK)
+                                            MessageBox.Show("Passed", "", MessageBoxButtons.OK)
                                         Else
-                                            Dim result As DialogResult = MessageBox.Show("Failed", "", MessageBoxButtons.OK)
+                                            MessageBox.Show("Failed", "", MessageBoxButtons.OK)
                                         End If
 
 
@@ -448,7 +447,7 @@ Partial Public Class NanoCommander
                                             ' slot words(2), which must be 0-9.
                                             Dim pos As Int16 = Convert.ToInt16(varPars(2))
                                             buffer1(1) = Convert.ToByte(varPars(1))
-                                            ExecuteExtendedCommand(buffer1, CByte(2), resp, 10, False)
+                                            ExecuteExtendedCommand(buffer1, 2, resp, 10, False)
                                             ScriptVar(pos) = CommToInt16(resp, 6)
                                         End If
                                     Case Else
@@ -501,7 +500,7 @@ Partial Public Class NanoCommander
         If loopCount(0) <> 0 Then active = active & loopCount(0).ToString
         Dim i As Int64 = 1
         While loopCount(i) > 0
-            active = active & ":" & loopCount(CInt(i)).ToString
+            active = active & ":" & loopCount(i).ToString
             i += 1
         End While
         TextBoxLoopCount.Text = active

@@ -424,6 +424,4 @@ Partial Public Class NanoCommander
         frmFWupgrade.Show()
     End Sub
 
-#Region "Fields"
-#End Region 'Fields
 End Class

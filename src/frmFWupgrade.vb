@@ -60,23 +60,23 @@ Public Class frmFWupgrade
                     CRCregister >>= 1
                 End If
             Next
-            crcFW = Convert.ToUInt16((Convert.ToUInt16((crcFW >> 8)) Or (Convert.ToUInt16((crcFW << 8)))))
+            crcFW = (crcFW >> 8) Or (crcFW << 8)
             crcFW = crcFW Xor ch
-            crcFW = crcFW Xor Convert.ToUInt16(((crcFW And 255) >> 4))
-            crcFW = crcFW Xor Convert.ToUInt16((crcFW << 12))
-            crcFW = crcFW Xor Convert.ToUInt16(((crcFW And 255) << 5))
+            crcFW = crcFW Xor ((crcFW And 255) >> 4)
+            crcFW = crcFW Xor (crcFW << 12)
+            crcFW = crcFW Xor ((crcFW And 255) << 5)
         Next
         CRCreader.Close()
         ' This extends crcFW over FileSize Mod 50 bytes of &HFF. For example, a 130-byte file adds
         ' 30.
         For i = 0 To FileSize Mod 50 - 1
             ch = 255
-            crcFW = Convert.ToUInt16((Convert.ToUInt16((crcFW >> 8)) Or (Convert.ToUInt16((crcFW << 8)))))
+            crcFW = (crcFW >> 8) Or (crcFW << 8)
             crcFW = crcFW Xor ch
 
-            crcFW = crcFW Xor Convert.ToUInt16(((crcFW And 255) >> 4))
-            crcFW = crcFW Xor Convert.ToUInt16((crcFW << 12))
-            crcFW = crcFW Xor Convert.ToUInt16(((crcFW And 255) << 5))
+            crcFW = crcFW Xor ((crcFW And 255) >> 4)
+            crcFW = crcFW Xor (crcFW << 12)
+            crcFW = crcFW Xor ((crcFW And 255) << 5)
         Next
         fileStream.Close()
     End Sub
