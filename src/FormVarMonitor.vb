@@ -62,7 +62,7 @@ Public Class FormVarMonitor
 
     End Sub
 
-    Private Sub ButtonBrowseScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowseVarList.Click
+    Private Sub ButtonBrowseVarList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowseVarList.Click
         If OpenFileDialogVarList.ShowDialog() = Windows.Forms.DialogResult.OK Then
             TextBoxVarListFile.Text = OpenFileDialogVarList.FileName
             LoadVarTable(TextBoxVarListFile.Text)
